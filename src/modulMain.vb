@@ -12,7 +12,7 @@ Module modulMain
     ''' <summary>
     ''' Every loader opens its own connection with this string.
     ''' </summary>
-    Public strConnect As String = "UID=app_user;PWD=<password>;SERVER=sql.example,5001;APP=;WSID=;DATABASE=ClickOnceSecurity"
+    Public strConnect As String = ConfigurationManager.ConnectionStrings("ClickOnceSecurity").ConnectionString
 
     ''' <summary>
     ''' Lists all clients by name, with two columns: the Id, then the client name.
