@@ -15,6 +15,11 @@ Module modulMain
     Public strConnect As String = ConfigurationManager.ConnectionStrings("ClickOnceSecurity").ConnectionString
 
     ''' <summary>
+    ''' The deployment share that the manifest paths of CO_GetVersiuni are relative to.
+    ''' </summary>
+    Public strDeploymentShare As String = ConfigurationManager.AppSettings("DeploymentShare")
+
+    ''' <summary>
     ''' Lists all clients by name, with two columns: the Id, then the client name.
     ''' </summary>
     Public Sub IncarcaListaClienti(ByRef lstView As ListView, ByVal meniu As ContextMenuStrip)
@@ -188,7 +193,7 @@ Module modulMain
                     lstItem.Checked = True
                 End If
                 ' A NULL path field leaves just the share root.
-                strPath = "\\192.168.1.5\netERP\app\" & IIf(IsDBNull(dr(3)), "", dr(3))
+                strPath = strDeploymentShare & IIf(IsDBNull(dr(3)), "", dr(3))
                 Try
 
                     arrDate = VersionDate(strPath)
@@ -230,7 +235,10 @@ Module modulMain
         Dim arrDate As New ArrayList
         Try
             objdocument = New XmlDocument
-
+            objdocument.Load(strPath)
+            manifest = objdocument.DocumentElement
+            deployment = manifest("assemblyIdentity", manifest.NamespaceURI)
+            arrDate.AddRange({IO.File.GetLastWriteTime(strPath), deployment.GetAttribute("version")})
         Catch ex As Exception
 
         End Try
