@@ -621,6 +621,38 @@ Public Class frmMain
     End Sub
 
     Private Sub ComentariiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComentariiToolStripMenuItem.Click
+        ' Cancel returns an empty string and leaves the comment as it is. The comment belongs to the
+        ' version, in the field CO_GetVersiuni returns as Comentarii.
+        Dim strComentarii As String = InputBox("Introduceti comentariile", "Comentarii versiune", lstVersiuni.FocusedItem.SubItems(4).Text)
+        If strComentarii <> "" Then
+            Dim objConnect As New SqlConnection(strConnect)
+            Dim pQuery As String = "Update Versiuni Set Comentarii = @Comentarii where IdVersiune = @IdVersiune"
+            Dim objCmd As SqlCommand
 
+            Try
+                objConnect.Open()
+
+                objCmd = New SqlCommand(pQuery, objConnect)
+                objCmd.Parameters.AddWithValue("@Comentarii", strComentarii)
+                objCmd.Parameters.AddWithValue("@IdVersiune", lstVersiuni.FocusedItem.SubItems(0).Text)
+
+                objCmd.ExecuteNonQuery()
+
+                objConnect.Close()
+
+                'Reincarcam lista versiunilor
+                IncarcaListaVersiuni(lstVersiuni, lstAplicatii.FocusedItem.SubItems(0).Text, lstIP.FocusedItem.SubItems(0).Text, ContextMenuVersiuni)
+            Catch ex As Exception
+                MsgBox(ex.Message)
+            End Try
+        End If
+    End Sub
+
+    Private Sub InchidereToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InchidereToolStripMenuItem.Click
+        Me.Close()
+    End Sub
+
+    Private Sub AplicatiiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AplicatiiToolStripMenuItem.Click
+        frmSetariAplicatii.ShowDialog()
     End Sub
 End Class
