@@ -31,4 +31,29 @@ Public Module Baza
         Sql("delete from Clienti; delete from Locatii; delete from AdreseIP; delete from Aplicatii; delete from Versiuni; delete from NomDrepturi; delete from LOG")
     End Sub
 
+    ''' <summary>
+    ''' Empties the database, then adds client Alfa with the active address 192.168.1.20 at
+    ''' location Sediu, granted application Facturare (shown), whose versions are 2.0.0.0 and
+    ''' 1.0.0.0 with the second granted. Returns the keys by name.
+    ''' </summary>
+    Public Function Exemplu() As Dictionary(Of String, Integer)
+        Dim k As New Dictionary(Of String, Integer)
+        Reset()
+        k("Alfa") = Insert("Clienti", "IdClient", "Denumire", "Alfa")
+        k("Sediu") = Insert("Locatii", "IdLocatie", "Denumire", "Sediu")
+        k("IP") = Insert("AdreseIP", "IdAdresa", "Adresa, IdPartener, IdLocatie, Activ", "192.168.1.20", k("Alfa"), k("Sediu"), 1)
+        k("Facturare") = Insert("Aplicatii", "IdAplicatie", "Aplicatie", "Facturare")
+        k("2.0") = Insert("Versiuni", "IdVersiune", "IdAplicatie, Versiune", k("Facturare"), "2.0.0.0")
+        k("1.0") = Insert("Versiuni", "IdVersiune", "IdAplicatie, Versiune, Comentarii", k("Facturare"), "1.0.0.0", "prima")
+        Insert("NomDrepturi", "IdDrept", "IdIpAddress, IdAplicatie, IdVersiuneApp, AfisareAplicatie", k("IP"), k("Facturare"), k("1.0"), 1)
+        Return k
+    End Function
+
+    ''' <summary>
+    ''' One column of a table's rows, in the order of its key.
+    ''' </summary>
+    Public Function Column(ByVal table As String, ByVal name As String, ByVal key As String) As Object()
+        Return Sql("select " & name & " from " & table & " order by " & key).Rows.Cast(Of DataRow)().Select(Function(r) r(0)).ToArray()
+    End Function
+
 End Module

@@ -1,36 +1,82 @@
 ''' <summary>
-''' Jobs 1 to 3: the start, adding and renaming a client.
+''' Jobs 1 to 3: the start, adding a client and renaming one.
 ''' </summary>
 Public Class ClientiTests
 
     <Fact>
-    Public Sub StartListsTheFirstClientsIPsApplicationsAndVersions()
-        Reset()
+    Public Sub StartSelectsTheFirstClientAndListsItsIPsApplicationsAndVersions()
+        Dim k = Exemplu()
         Insert("Clienti", "IdClient", "Denumire", "Beta")
-        Dim alfa As Integer = Insert("Clienti", "IdClient", "Denumire", "Alfa")
-        Dim sediu As Integer = Insert("Locatii", "IdLocatie", "Denumire", "Sediu")
-        Dim ip1 As Integer = Insert("AdreseIP", "IdAdresa", "Adresa, IdPartener, IdLocatie, Activ", "192.168.1.20", alfa, sediu, 1)
-        Insert("AdreseIP", "IdAdresa", "Adresa, IdPartener, IdLocatie, Activ", "10.0.0.7", alfa, sediu, 0)
-        Dim app As Integer = Insert("Aplicatii", "IdAplicatie", "Aplicatie", "Facturare")
-        Dim v1 As Integer = Insert("Versiuni", "IdVersiune", "IdAplicatie, Versiune, Comentarii", app, "1.0.0.1", "prima")
-        Dim v2 As Integer = Insert("Versiuni", "IdVersiune", "IdAplicatie, Versiune", app, "1.0.0.2")
-        Insert("NomDrepturi", "IdDrept", "IdIpAddress, IdAplicatie, IdVersiuneApp, AfisareAplicatie", ip1, app, v2, 1)
+        Dim ip2 As Integer = Insert("AdreseIP", "IdAdresa", "Adresa, IdPartener, IdLocatie, Activ", "10.0.0.7", k("Alfa"), Insert("Locatii", "IdLocatie", "Denumire", "Depozit"), 0)
 
         Using main As Form = Start()
             Assert.Equal("Manager versiuni", main.Text)
             Dim clienti As ListView = Find(main, "lstClienti")
-            Assert.Equal({alfa & "|Alfa", alfa - 1 & "|Beta"}, Rows(clienti))
+            Assert.Equal({k("Alfa") & "|Alfa", k("Alfa") + 1 & "|Beta"}, Rows(clienti))
             Assert.True(clienti.Items(0).Selected)
             Dim ips As ListView = Find(main, "lstIP")
             Assert.Equal({"Acces / Id IP", "Adresa IP", "Locatie"}, ips.Columns.Cast(Of ColumnHeader)().Select(Function(c) c.Text))
-            Assert.Equal({True, False}, ips.Items.Cast(Of ListViewItem)().Select(Function(i) i.Checked))
+            Assert.Equal({ip2 & "|10.0.0.7|Depozit", k("IP") & "|192.168.1.20|Sediu"}, Rows(ips))
+            Assert.Equal({False, True}, Checked(ips))
             Assert.True(ips.Items(0).Selected)
+            Assert.Empty(Rows(Find(main, "lstAplicatii")))
+
+            Choose(ips.Items(1))
             Dim aplicatii As ListView = Find(main, "lstAplicatii")
-            Assert.Equal({app & "|Facturare"}, Rows(aplicatii))
-            Assert.True(aplicatii.Items(0).Checked)
+            Assert.Equal({k("Facturare") & "|Facturare"}, Rows(aplicatii))
+            Assert.True(aplicatii.Items(0).Checked AndAlso aplicatii.Items(0).Selected)
             Dim versiuni As ListView = Find(main, "lstVersiuni")
-            Assert.Equal({v1 & "|1.0.0.1|0|0|prima", v2 & "|1.0.0.2|0|0|"}, Rows(versiuni))
-            Assert.Equal({False, True}, versiuni.Items.Cast(Of ListViewItem)().Select(Function(i) i.Checked))
+            Assert.Equal({k("2.0") & "|2.0.0.0|0|0|", k("1.0") & "|1.0.0.0|0|0|prima"}, Rows(versiuni))
+            Assert.Equal({False, True}, Checked(versiuni))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StartWithNoClientDisablesAdaugareIP()
+        Reset()
+        Using main As Form = Start()
+            Assert.Empty(Rows(Find(main, "lstClienti")))
+            Assert.False(CType(Find(main, "tsIP"), ToolStrip).Items("mbtnIPAdaugare").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AdaugareClientSavesTheNameReloadsAndSelectsTheLastRow()
+        Reset()
+        Insert("Clienti", "IdClient", "Denumire", "Alfa")
+        Using main As Form = Start(), d As New Dialogs(Dialogs.Typed("  Zeta D'Arc  "))
+            Click(main, "mbtnClientiAdaugare")
+            Assert.Equal({" ", "Clientul a fost introdus cu succes!"}, d.Shown)
+            Assert.Equal({"Alfa", "Zeta D'Arc"}, Column("Clienti", "Denumire", "IdClient"))
+            Dim clienti As ListView = Find(main, "lstClienti")
+            Assert.Equal("Zeta D'Arc", clienti.Items(1).SubItems(1).Text)
+            Assert.True(clienti.Items(1).Selected)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AdaugareClientRefusesCancelEmptyAndExistingNames()
+        Reset()
+        Insert("Clienti", "IdClient", "Denumire", "Alfa")
+        Using main As Form = Start(), d As New Dialogs(Dialogs.Cancelled, Dialogs.Typed(" "), Dialogs.Typed("ALFA"))
+            Click(main, "mbtnClientiAdaugare")
+            Click(main, "mbtnClientiAdaugare")
+            Click(main, "mbtnClientiAdaugare")
+            Assert.Equal({" ", " ", "Nu ati introdus numele clientului!", " ", "Numele clientului exista deja in baza de date!"}, d.Shown)
+            Assert.Equal({"Alfa"}, Column("Clienti", "Denumire", "IdClient"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ModificareRenamesTheClientUnlessOnlyTheCaseChanges()
+        Dim k = Exemplu()
+        Using main As Form = Start(), d As New Dialogs(Dialogs.Typed("ALFA"), Dialogs.Typed("Alfa Nou"))
+            Click(main, "ModificareClientToolStripMenuItem")
+            Assert.Equal({"Alfa"}, Column("Clienti", "Denumire", "IdClient"))
+            Click(main, "ModificareClientToolStripMenuItem")
+            Assert.Equal({"Alfa", "Nu ati modificat numele clientului!", "Alfa", "Numele clientului a fost modificat cu succes!"}, d.Shown)
+            Assert.Equal({"Alfa Nou"}, Column("Clienti", "Denumire", "IdClient"))
+            Assert.Equal({k("Alfa") & "|Alfa Nou"}, Rows(Find(main, "lstClienti")))
         End Using
     End Sub
 

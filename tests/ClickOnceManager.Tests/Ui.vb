@@ -32,19 +32,16 @@ Public Module Ui
             CType(found(0), Button).PerformClick()
             Return
         End If
-        For Each c As Control In Descendants(f)
-            For Each strip As ToolStrip In {TryCast(c, ToolStrip), c.ContextMenuStrip}
-                If strip IsNot Nothing AndAlso strip.Items.Find(name, True).Length > 0 Then
-                    strip.Items.Find(name, True)(0).PerformClick()
-                    Return
-                End If
-            Next
-        Next
-        Throw New ArgumentException("No item " & name)
+        Dim strips = Descendants(f).SelectMany(Function(c) {TryCast(c, ToolStrip), c.ContextMenuStrip}).Where(Function(strip) strip IsNot Nothing)
+        strips.SelectMany(Function(strip) Items(strip.Items)).First(Function(i) i.Name = name).PerformClick()
     End Sub
 
     Private Function Descendants(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(child) {child}.Concat(Descendants(child)))
+    End Function
+
+    Private Function Items(ByVal collection As ToolStripItemCollection) As IEnumerable(Of ToolStripItem)
+        Return collection.Cast(Of ToolStripItem)().SelectMany(Function(i) {i}.Concat(If(TypeOf i Is ToolStripMenuItem, Items(CType(i, ToolStripMenuItem).DropDownItems), {})))
     End Function
 
     ''' <summary>
@@ -52,6 +49,29 @@ Public Module Ui
     ''' </summary>
     Public Function Rows(ByVal list As Control) As String()
         Return CType(list, ListView).Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' The row of a list whose first cell is the key.
+    ''' </summary>
+    Public Function Row(ByVal list As Control, ByVal key As Object) As ListViewItem
+        Return CType(list, ListView).Items.Cast(Of ListViewItem)().First(Function(i) i.Text = key.ToString())
+    End Function
+
+    Public Function Checked(ByVal list As Control) As Boolean()
+        Return CType(list, ListView).Items.Cast(Of ListViewItem)().Select(Function(i) i.Checked).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Focuses and selects a row, as a user's click does.
+    ''' </summary>
+    Public Sub Choose(ByVal item As ListViewItem)
+        item.Focused = True
+        item.Selected = True
+    End Sub
+
+    Public Function Texts(ByVal combo As Control) As String()
+        Return CType(combo, ComboBox).Items.Cast(Of DataRowView)().Select(Function(r) r("Denumire").ToString()).ToArray()
     End Function
 
 End Module
