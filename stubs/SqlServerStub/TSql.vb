@@ -1,3 +1,4 @@
+' Part of the SQL Server stand-in for ClickOnceManager (see Program.vb).
 ''' <summary>
 ''' Runs T-SQL batches on one in-memory SQLite database, rewriting the T-SQL that the program and
 ''' the schema use: (nolock) hints, SELECT TOP n, ISNULL, getdate(), + beside a text literal,

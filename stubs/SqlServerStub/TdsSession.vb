@@ -1,3 +1,4 @@
+' Part of the SQL Server stand-in for ClickOnceManager (see Program.vb).
 ''' <summary>
 ''' One client connection of the stand-in: reads TDS messages (PRELOGIN, LOGIN7, SQL batch, RPC
 ''' sp_executesql, attention) and answers each with a tabular result message.
