@@ -2,8 +2,8 @@
 ''' <summary>
 ''' Runs T-SQL batches on one in-memory SQLite database, rewriting the T-SQL that the program and
 ''' the schema use: (nolock) hints, SELECT TOP n, ISNULL, getdate(), + beside a text literal,
-''' N'' literals, int IDENTITY keys, DECLARE with SELECT @v = ..., several statements in a batch,
-''' CREATE PROCEDURE with EXEC of it, and GO between batches of a script.
+''' int IDENTITY keys, DECLARE with SELECT @v = ..., several statements in a batch, CREATE
+''' PROCEDURE with EXEC of it, and GO between batches of a script.
 ''' </summary>
 Public Class TSql
 
@@ -84,11 +84,9 @@ Public Class TSql
             Dim arguments As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
             Dim args As String() = If(m.Groups(4).Value.Trim() = "", New String() {}, m.Groups(4).Value.Split(","c))
             For i As Integer = 0 To args.Length - 1
-                Dim arg As Match = Regex.Match(args(i), "^\s*(?:(@\w+)\s*=\s*)?(.*?)\s*$", RegexOptions.Singleline)
-                Dim name As String = If(arg.Groups(1).Success, arg.Groups(1).Value, proc.Parameters(i))
-                Dim value As Object = ValueOf(Unmask(arg.Groups(2).Value, literals), variables)
-                If proc.Types(proc.Parameters.IndexOf(name)).ToLower().Contains("int") AndAlso TypeOf value Is String Then value = CLng(value)
-                arguments(name) = value
+                Dim value As Object = ValueOf(Unmask(args(i).Trim(), literals), variables)
+                If proc.Types(i).ToLower().Contains("int") AndAlso TypeOf value Is String Then value = CLng(value)
+                arguments(proc.Parameters(i)) = value
             Next
             Dim inner As New List(Of String)
             For Each bodyStatement As String In Split(Mask(proc.Body, inner))
@@ -152,15 +150,13 @@ Public Class TSql
     ''' Rewrites one statement, its text literals masked, from T-SQL to SQLite.
     ''' </summary>
     Private Shared Function Rewrite(ByVal sql As String) As String
-        Dim top As Match = Regex.Match(sql, "^(\s*select\s+)top\s*\(?\s*(\d+)\s*\)?", RegexOptions.IgnoreCase)
+        Dim top As Match = Regex.Match(sql, "^(\s*select\s+)top\s+(\d+)", RegexOptions.IgnoreCase)
         If top.Success Then sql = top.Groups(1).Value & sql.Substring(top.Length) & " LIMIT " & top.Groups(2).Value
-        sql = Regex.Replace(sql, "(\bwith\s*)?\(\s*nolock\s*\)", "", RegexOptions.IgnoreCase)
+        sql = Regex.Replace(sql, "\(\s*nolock\s*\)", "", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "\bisnull\s*\(", "ifnull(", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "\bgetdate\s*\(\s*\)", "(datetime('now','localtime'))", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "(?<=\x01\d+\x01\s*)\+|\+(?=\s*\x01)", "||")
-        sql = Regex.Replace(sql, "\bN(?=\x01)", "")
-        sql = Regex.Replace(sql, "\bint\s+identity\s*\(\s*\d+\s*,\s*\d+\s*\)\s*(not\s+null\s+)?primary\s+key", "INTEGER PRIMARY KEY AUTOINCREMENT", RegexOptions.IgnoreCase)
-        Return Regex.Replace(sql, "\(\s*max\s*\)", "", RegexOptions.IgnoreCase)
+        Return Regex.Replace(sql, "\bint\s+identity\s*\(\s*\d+\s*,\s*\d+\s*\)\s*primary\s+key", "INTEGER PRIMARY KEY AUTOINCREMENT", RegexOptions.IgnoreCase)
     End Function
 
     ''' <summary>
@@ -201,8 +197,8 @@ Public Class TSql
 
     ''' <summary>
     ''' Splits a masked batch into statements at semicolons and where a statement keyword starts
-    ''' outside parentheses and brackets; SELECT goes on a statement after UNION (ALL, EXCEPT,
-    ''' INTERSECT) and within INSERT ... SELECT.
+    ''' outside parentheses and brackets; SELECT after UNION (ALL, EXCEPT, INTERSECT) goes on the
+    ''' statement.
     ''' </summary>
     Private Shared Function Split(ByVal sql As String) As List(Of String)
         Dim statements As New List(Of String)
@@ -215,7 +211,7 @@ Public Class TSql
             If word = "(" Then depth += 1
             If word = ")" Then depth -= 1
             If depth = 0 AndAlso (word = ";" OrElse (StatementStart.IsMatch(word) AndAlso first <> "" AndAlso
-                    Not (word = "select" AndAlso (first = "insert" OrElse first = "create" OrElse {"union", "all", "except", "intersect"}.Contains(previous))))) Then
+                    Not (word = "select" AndAlso {"union", "all", "except", "intersect"}.Contains(previous)))) Then
                 statements.Add(current.ToString())
                 current.Clear()
                 first = ""
@@ -229,7 +225,7 @@ Public Class TSql
     End Function
 
     ''' <summary>
-    ''' The value of an EXEC argument: a variable, NULL, a number or a text literal.
+    ''' The value of an EXEC argument: a variable, NULL, a text literal or a whole number.
     ''' </summary>
     Private Shared Function ValueOf(ByVal arg As String, ByVal variables As Dictionary(Of String, Object)) As Object
         If arg.StartsWith("@") Then
@@ -237,10 +233,8 @@ Public Class TSql
             Return variables(arg)
         End If
         If arg.ToUpper() = "NULL" Then Return DBNull.Value
-        If arg.StartsWith("N'") Then arg = arg.Substring(1)
         If arg.StartsWith("'") Then Return arg.Substring(1, arg.Length - 2).Replace("''", "'")
-        If Long.TryParse(arg, Nothing) Then Return CLng(arg)
-        Return Double.Parse(arg, Globalization.CultureInfo.InvariantCulture)
+        Return CLng(arg)
     End Function
 
 End Class

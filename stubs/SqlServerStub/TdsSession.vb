@@ -1,7 +1,7 @@
 ' Part of the SQL Server stand-in for ClickOnceManager (see Program.vb).
 ''' <summary>
 ''' One client connection of the stand-in: reads TDS messages (PRELOGIN, LOGIN7, SQL batch, RPC
-''' sp_executesql, attention) and answers each with a tabular result message.
+''' sp_executesql) and answers each with a tabular result message.
 ''' </summary>
 Public Class TdsSession
 
@@ -31,8 +31,6 @@ Public Class TdsSession
                         Send(Answer(Encoding.Unicode.GetString(payload, HeadersLength(payload), payload.Length - HeadersLength(payload)), New Dictionary(Of String, Object)))
                     Case &H3
                         Send(RpcAnswer(payload))
-                    Case &H6
-                        Send(Tokens(Sub(w) WriteDone(w, &H20, 0, 0)))
                     Case Else
                         Throw New InvalidDataException("Unsupported TDS message type " & type)
                 End Select
@@ -96,6 +94,14 @@ Public Class TdsSession
         w.Write(Encoding.Unicode.GetBytes(s))
     End Sub
 
+    Private Shared Sub WriteEnvChange(ByVal w As BinaryWriter, ByVal type As Byte, ByVal newValue As String, ByVal oldValue As String)
+        WriteToken(w, &HE3, Sub(b)
+                                b.Write(type)
+                                WriteBVarchar(b, newValue)
+                                WriteBVarchar(b, oldValue)
+                            End Sub)
+    End Sub
+
     Private Shared Sub WriteDone(ByVal w As BinaryWriter, ByVal status As Integer, ByVal curCmd As Integer, ByVal count As Long)
         w.Write(CByte(&HFD))
         w.Write(CUShort(status))
@@ -121,22 +127,14 @@ Public Class TdsSession
         If database = "" Then database = "master"
         packetSize = CInt(size)
         Return Tokens(Sub(w)
-                          WriteToken(w, &HE3, Sub(b)
-                                                  b.Write(CByte(1))
-                                                  WriteBVarchar(b, database)
-                                                  WriteBVarchar(b, "master")
-                                              End Sub)
+                          WriteEnvChange(w, 1, database, "master")
                           WriteToken(w, &HE3, Sub(b)
                                                   b.Write(CByte(7))
                                                   b.Write(CByte(5))
                                                   b.Write(Collation)
                                                   b.Write(CByte(0))
                                               End Sub)
-                          WriteToken(w, &HE3, Sub(b)
-                                                  b.Write(CByte(4))
-                                                  WriteBVarchar(b, size)
-                                                  WriteBVarchar(b, "4096")
-                                              End Sub)
+                          WriteEnvChange(w, 4, size, "4096")
                           WriteToken(w, &HAD, Sub(b)
                                                   b.Write(CByte(1))
                                                   b.Write(New Byte() {&H74, 0, 0, 4})
@@ -160,12 +158,7 @@ Public Class TdsSession
     ''' </summary>
     Private Function RpcAnswer(ByVal payload As Byte()) As Byte()
         Dim r As New PayloadReader(payload, HeadersLength(payload))
-        Dim nameLength As Integer = r.U16()
-        If nameLength = &HFFFF Then
-            If r.U16() <> 10 Then Throw New InvalidDataException("Only sp_executesql is supported")
-        ElseIf r.Text(nameLength).ToLower() <> "sp_executesql" Then
-            Throw New InvalidDataException("Only sp_executesql is supported")
-        End If
+        If r.U16() <> &HFFFF OrElse r.U16() <> 10 Then Throw New InvalidDataException("Only sp_executesql is supported")
         r.U16()
         Dim values As New List(Of Object)
         Dim parameters As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
@@ -215,7 +208,7 @@ Public Class TdsSession
 
     ''' <summary>
     ''' Column types as SQL Server would give them: whole numbers as int (bigint past its range),
-    ''' real numbers as float, the rest as nvarchar (nvarchar(max) past 4000 characters).
+    ''' the rest as nvarchar (nvarchar(max) past 4000 characters).
     ''' </summary>
     Private Shared Sub WriteResult(ByVal w As BinaryWriter, ByVal result As TSql.Result, ByVal more As Boolean)
         If result.Columns IsNot Nothing Then
@@ -230,8 +223,6 @@ Public Class TdsSession
                     kind = If(result.Types(i).ToUpper().Contains("INT"), 4, 0)
                 ElseIf values.All(Function(v) TypeOf v Is Long) Then
                     kind = If(values.All(Function(v) v >= Integer.MinValue AndAlso v <= Integer.MaxValue), 4, 8)
-                ElseIf values.All(Function(v) TypeOf v Is Long OrElse TypeOf v Is Double) Then
-                    kind = 9
                 Else
                     kind = If(values.Any(Function(v) Convert.ToString(v).Length > 4000), -1, 0)
                 End If
@@ -241,8 +232,6 @@ Public Class TdsSession
                 Select Case kind
                     Case 4, 8
                         w.Write(New Byte() {&H26, CByte(kind)})
-                    Case 9
-                        w.Write(New Byte() {&H6D, 8})
                     Case Else
                         w.Write(CByte(&HE7))
                         w.Write(CUShort(If(kind = 0, 8000, &HFFFF)))
@@ -264,14 +253,13 @@ Public Class TdsSession
         Dim text As Byte() = Nothing
         If Not IsDBNull(value) Then text = Encoding.Unicode.GetBytes(Convert.ToString(value, Globalization.CultureInfo.InvariantCulture))
         Select Case kind
-            Case 4, 8, 9
+            Case 4, 8
                 If IsDBNull(value) Then
                     w.Write(CByte(0))
                 Else
-                    w.Write(CByte(If(kind = 4, 4, 8)))
+                    w.Write(CByte(kind))
                     If kind = 4 Then w.Write(CInt(value))
                     If kind = 8 Then w.Write(CLng(value))
-                    If kind = 9 Then w.Write(CDbl(value))
                 End If
             Case 0
                 w.Write(CUShort(If(text Is Nothing, &HFFFF, text.Length)))
