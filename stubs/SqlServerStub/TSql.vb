@@ -2,8 +2,8 @@
 ''' <summary>
 ''' Runs T-SQL batches on one in-memory SQLite database, rewriting the T-SQL that the program and
 ''' the schema use: (nolock) hints, SELECT TOP n, ISNULL, getdate(), + beside a text literal,
-''' int IDENTITY keys, DECLARE with SELECT @v = ..., several statements in a batch, CREATE
-''' PROCEDURE with EXEC of it, and GO between batches of a script.
+''' int IDENTITY keys, text columns (which ignore letter case), DECLARE with SELECT @v = ...,
+''' several statements in a batch, CREATE PROCEDURE with EXEC of it, and GO between batches.
 ''' </summary>
 Public Class TSql
 
@@ -29,8 +29,14 @@ Public Class TSql
     Private ReadOnly connection As New SqliteConnection("Data Source=:memory:")
     Private ReadOnly procedures As New Dictionary(Of String, Procedure)(StringComparer.OrdinalIgnoreCase)
 
+    ''' <summary>
+    ''' Opens the database with SQL Server's default case-insensitive collation for text columns
+    ''' and a LOWER that lowers every letter, not only A to Z as SQLite's does.
+    ''' </summary>
     Public Sub New()
         connection.Open()
+        connection.CreateCollation("CI", Function(x As String, y As String) String.Compare(x, y, StringComparison.InvariantCultureIgnoreCase))
+        connection.CreateFunction("lower", Function(value As Object) If(TypeOf value Is String, CStr(value).ToLowerInvariant(), value))
     End Sub
 
     ''' <summary>
@@ -156,6 +162,7 @@ Public Class TSql
         sql = Regex.Replace(sql, "\bisnull\s*\(", "ifnull(", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "\bgetdate\s*\(\s*\)", "(datetime('now','localtime'))", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "(?<=\x01\d+\x01\s*)\+|\+(?=\s*\x01)", "||")
+        If Regex.IsMatch(sql, "^\s*create\s+table\b", RegexOptions.IgnoreCase) Then sql = Regex.Replace(sql, "\bn?(var)?char\s*\(\s*(\d+|max)\s*\)|\bn?text\b", "$0 COLLATE CI", RegexOptions.IgnoreCase)
         Return Regex.Replace(sql, "\bint\s+identity\s*\(\s*\d+\s*,\s*\d+\s*\)\s*primary\s+key", "INTEGER PRIMARY KEY AUTOINCREMENT", RegexOptions.IgnoreCase)
     End Function
 

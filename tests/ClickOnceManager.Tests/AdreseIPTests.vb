@@ -30,6 +30,7 @@ Public Class AdreseIPTests
     <Fact>
     Public Sub LocatieNouaRefusesEmptyAndKnownNamesAndAnulareSavesNoAddress()
         Exemplu()
+        Insert("Locatii", "IdLocatie", "Denumire", "Șantier")
         Dim combo As String() = Nothing
         Using main As Form = Start(), d As New Dialogs(Sub(f)
                                                            Click(f, "btnLocatieNoua")
@@ -38,11 +39,11 @@ Public Class AdreseIPTests
                                                            combo = Texts(Find(f, "cboLocatii"))
                                                            Find(f, "txtIPAddress").Text = "10.1.2.3"
                                                            Click(f, "btnAnulare")
-                                                       End Sub, Dialogs.Typed(" "), Dialogs.Typed("SEDIU"), Dialogs.Typed(" Depozit "))
+                                                       End Sub, Dialogs.Typed(" "), Dialogs.Typed("ȘANTIER"), Dialogs.Typed(" depozit "))
             Click(main, "mbtnIPAdaugare")
             Assert.Equal({" ", "Nu ati introdus locatia!", " ", "Locatia exista deja in baza de date!", " "}, d.Shown)
-            Assert.Equal({"----", "Depozit", "Sediu"}, combo)
-            Assert.Equal({"Sediu", "Depozit"}, Column("Locatii", "Denumire", "IdLocatie"))
+            Assert.Equal({"----", "depozit", "Șantier", "Sediu"}, combo)
+            Assert.Equal({"Sediu", "Șantier", "depozit"}, Column("Locatii", "Denumire", "IdLocatie"))
             Assert.Equal({"192.168.1.20"}, Column("AdreseIP", "Adresa", "IdAdresa"))
         End Using
     End Sub

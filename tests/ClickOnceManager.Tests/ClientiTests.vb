@@ -6,13 +6,14 @@ Public Class ClientiTests
     <Fact>
     Public Sub StartSelectsTheFirstClientAndListsItsIPsApplicationsAndVersions()
         Dim k = Exemplu()
-        Insert("Clienti", "IdClient", "Denumire", "Beta")
+        Insert("Clienti", "IdClient", "Denumire", "Gamma")
+        Insert("Clienti", "IdClient", "Denumire", "beta")
         Dim ip2 As Integer = Insert("AdreseIP", "IdAdresa", "Adresa, IdPartener, IdLocatie, Activ", "10.0.0.7", k("Alfa"), Insert("Locatii", "IdLocatie", "Denumire", "Depozit"), 0)
 
         Using main As Form = Start()
             Assert.Equal("Manager versiuni", main.Text)
             Dim clienti As ListView = Find(main, "lstClienti")
-            Assert.Equal({k("Alfa") & "|Alfa", k("Alfa") + 1 & "|Beta"}, Rows(clienti))
+            Assert.Equal({k("Alfa") & "|Alfa", k("Alfa") + 2 & "|beta", k("Alfa") + 1 & "|Gamma"}, Rows(clienti))
             Assert.True(clienti.Items(0).Selected)
             Dim ips As ListView = Find(main, "lstIP")
             Assert.Equal({"Acces / Id IP", "Adresa IP", "Locatie"}, ips.Columns.Cast(Of ColumnHeader)().Select(Function(c) c.Text))
@@ -57,13 +58,13 @@ Public Class ClientiTests
     <Fact>
     Public Sub AdaugareClientRefusesCancelEmptyAndExistingNames()
         Reset()
-        Insert("Clienti", "IdClient", "Denumire", "Alfa")
-        Using main As Form = Start(), d As New Dialogs(Dialogs.Cancelled, Dialogs.Typed(" "), Dialogs.Typed("ALFA"))
+        Insert("Clienti", "IdClient", "Denumire", "Ștefan Impex")
+        Using main As Form = Start(), d As New Dialogs(Dialogs.Cancelled, Dialogs.Typed(" "), Dialogs.Typed("ȘTEFAN IMPEX"))
             Click(main, "mbtnClientiAdaugare")
             Click(main, "mbtnClientiAdaugare")
             Click(main, "mbtnClientiAdaugare")
             Assert.Equal({" ", " ", "Nu ati introdus numele clientului!", " ", "Numele clientului exista deja in baza de date!"}, d.Shown)
-            Assert.Equal({"Alfa"}, Column("Clienti", "Denumire", "IdClient"))
+            Assert.Equal({"Ștefan Impex"}, Column("Clienti", "Denumire", "IdClient"))
         End Using
     End Sub
 
