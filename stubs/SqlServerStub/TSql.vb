@@ -162,7 +162,7 @@ Public Class TSql
         sql = Regex.Replace(sql, "\bisnull\s*\(", "ifnull(", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "\bgetdate\s*\(\s*\)", "(datetime('now','localtime'))", RegexOptions.IgnoreCase)
         sql = Regex.Replace(sql, "(?<=\x01\d+\x01\s*)\+|\+(?=\s*\x01)", "||")
-        If Regex.IsMatch(sql, "^\s*create\s+table\b", RegexOptions.IgnoreCase) Then sql = Regex.Replace(sql, "\bn?(var)?char\s*\(\s*(\d+|max)\s*\)|\bn?text\b", "$0 COLLATE CI", RegexOptions.IgnoreCase)
+        If Regex.IsMatch(sql, "^\s*create\s+table\b", RegexOptions.IgnoreCase) Then sql = Regex.Replace(sql, "\bnvarchar\s*\(\s*\d+\s*\)", "$0 COLLATE CI", RegexOptions.IgnoreCase)
         Return Regex.Replace(sql, "\bint\s+identity\s*\(\s*\d+\s*,\s*\d+\s*\)\s*primary\s+key", "INTEGER PRIMARY KEY AUTOINCREMENT", RegexOptions.IgnoreCase)
     End Function
 

@@ -23,7 +23,7 @@ Public Class AdreseIPTests
             Assert.Equal({"Nu ati introdus adresa IP!", "Adresa IP nu este valida!", "Nu ati selectat locatia!", "Adresa IP exista deja in baza de date!", "Adresa IP a fost introdusa cu succes!"}, d.Shown)
             Dim saved As DataRow = Sql("select IdAdresa, IdPartener, IdLocatie, Activ, Extern from AdreseIP where Adresa = '10.1.2.3'").Rows(0)
             Assert.Equal({saved(0), k("Alfa"), k("Sediu"), 0, 1}, saved.ItemArray)
-            Assert.Equal(saved(0) & "|10.1.2.3|Sediu", String.Join("|", Row(Find(main, "lstIP"), saved(0)).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text)))
+            Assert.Contains(saved(0) & "|10.1.2.3|Sediu", Rows(Find(main, "lstIP")))
         End Using
     End Sub
 
