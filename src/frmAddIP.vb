@@ -12,13 +12,13 @@ Public Class frmAddIP
     Public Function IsValidIP(ByVal addr As String) As Boolean
         ' check for null reference and catch that condition
         ' if this function returns true, the IP address is of 
-        ' valid format
+        ' valid format; an IPv4 address must have all four dotted parts
         Dim ip As System.Net.IPAddress = Nothing
         Dim res As Boolean = False
         If String.IsNullOrEmpty(addr) = True Then
             res = False
         Else
-            res = System.Net.IPAddress.TryParse(addr, ip)
+            res = System.Net.IPAddress.TryParse(addr, ip) AndAlso (ip.AddressFamily <> System.Net.Sockets.AddressFamily.InterNetwork OrElse addr.Split("."c).Length = 4)
         End If
         Return res
     End Function
@@ -84,6 +84,8 @@ Public Class frmAddIP
                 Else
 
                     MsgBox("Adresa IP exista deja in baza de date!", MsgBoxStyle.Exclamation)
+                    dtrIP.Close()
+                    cnUpdate.Close()
                     Exit Sub
                 End If
 
@@ -93,6 +95,7 @@ Public Class frmAddIP
 
             Catch ex As Exception
                 MsgBox(ex.Message)
+                cnUpdate.Close()
             End Try
         Else
             MsgBox("Nu ati introdus adresa IP!", MsgBoxStyle.Information)
@@ -125,13 +128,13 @@ Public Class frmAddIP
         Dim dtrLocatie As SqlDataReader
 
         ' The default is a single space: Cancel returns "" and does nothing, while accepting the
-        ' untouched default shows the message below.
+        ' untouched default or any blank name shows the message below.
         strLocatie = InputBox("Introduceti noua locatie!", "Locatie noua", " ")
 
 
         If strLocatie <> "" Then
 
-            If strLocatie = " " Then
+            If strLocatie.Trim = "" Then
                 MsgBox("Nu ati introdus locatia!", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
@@ -160,6 +163,8 @@ Public Class frmAddIP
                 Else
 
                     MsgBox("Locatia exista deja in baza de date!", MsgBoxStyle.Exclamation)
+                    dtrLocatie.Close()
+                    cnUpdate.Close()
                     Exit Sub
                 End If
 
@@ -170,6 +175,7 @@ Public Class frmAddIP
 
             Catch ex As Exception
                 MsgBox(ex.Message)
+                cnUpdate.Close()
             End Try
         End If
     End Sub

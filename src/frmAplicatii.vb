@@ -77,6 +77,7 @@ Public Class frmAplicatii
                 Me.Close()
             Catch ex As Exception
                 MsgBox(ex.Message)
+                conn.Close()
             End Try
 
         End If

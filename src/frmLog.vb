@@ -21,7 +21,9 @@ Public Class frmLog
 
     Private Sub SelectareIPToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectareIPToolStripMenuItem.Click
 
-        ' Shows sub-item 1 of the focused row in an editable box; the text returned is not used.
+        ' Shows sub-item 1 of the focused row in an editable box; the text returned is not used. With
+        ' no focused row, such as right after a reload, there is nothing to show.
+        If lstLog.FocusedItem Is Nothing Then Exit Sub
         InputBox("Adresa IP: ", "Adresa IP", lstLog.FocusedItem.SubItems.Item(1).Text)
 
     End Sub

@@ -226,8 +226,8 @@ Public Class frmMain
             Cmd.Parameters.AddWithValue("@IdAplicatie", lstAplicatii.FocusedItem.SubItems(0).Text)
             Cmd.Parameters.AddWithValue("@IdIpAddress", lstIP.FocusedItem.SubItems(0).Text)
 
-            ' A caught database error is shown, and the button reset and success message below
-            ' still run.
+            ' A caught database error is shown and ends the save, so the button stays enabled and
+            ' no success is reported.
             Try
                 'Deschidem conexiune
                 ConnectionInstance.Open()
@@ -240,6 +240,8 @@ Public Class frmMain
             Catch ex As Exception
                 'Afisam mesajul de eroare
                 MsgBox(ex.Message)
+                ConnectionInstance.Close()
+                Exit Sub
             End Try
 
             'Dezactivare buton salvare modif versiuni
@@ -340,7 +342,7 @@ Public Class frmMain
         'Setam comanda
         Cmd = New SqlCommand(strQuery, ConnectionInstance)
         ' With an empty list neither branch runs, the command text stays empty and ExecuteNonQuery
-        ' throws; the catch below shows that message.
+        ' throws; the catch below shows that message and ends the save.
         Cmd.Parameters.AddRange(lstParametri.ToArray())
 
         Try
@@ -355,6 +357,8 @@ Public Class frmMain
         Catch ex As Exception
             'Afisam mesajul de eroare
             MsgBox(ex.Message)
+            ConnectionInstance.Close()
+            Exit Sub
         End Try
 
         'Dezactivare buton salvare modif aplicatii
@@ -434,6 +438,8 @@ Public Class frmMain
         Catch ex As Exception
             'Afisam mesajul de eroare
             MsgBox(ex.Message)
+            ConnectionInstance.Close()
+            Exit Sub
         End Try
 
         'Dezactivare buton salvare modif IP
@@ -445,11 +451,12 @@ Public Class frmMain
 
     Private Sub mbtnClientiAdaugare_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mbtnClientiAdaugare.Click
         ' InputBox returns an empty string on Cancel. The single-space default lets OK on the
-        ' untouched box be told apart from Cancel: "" ends silently, while " " gives the warning.
+        ' untouched box be told apart from Cancel: "" ends silently, while a blank name gives the
+        ' warning.
         Dim strDenumireClient As String = InputBox("Introduceti numele clientului", "Adaugare client", " ")
         Dim strQuery As String
         If strDenumireClient <> "" Then
-            If strDenumireClient = " " Then
+            If strDenumireClient.Trim = "" Then
                 MsgBox("Nu ati introdus numele clientului!", MsgBoxStyle.Exclamation)
             Else
                 'Facem trim pe numele clientului
@@ -496,6 +503,8 @@ Public Class frmMain
                         MsgBox("Numele clientului exista deja in baza de date!", MsgBoxStyle.Exclamation)
 
                         ' Leaves before the list reload and the success message.
+                        myReader.Close()
+                        ConnectionInstance.Close()
                         Exit Sub
                     End If
 
@@ -504,6 +513,8 @@ Public Class frmMain
                 Catch ex As Exception
                     'Afisam mesajul
                     MsgBox(ex.Message)
+                    ConnectionInstance.Close()
+                    Exit Sub
                 End Try
 
                 'Reincarcam lista de clienti
@@ -519,6 +530,7 @@ Public Class frmMain
                     ' as in frmMain_Load.
                     lstClienti.Items(lstClienti.Items.Count() - 1).Focused = True
                     lstClienti.Items(lstClienti.Items.Count() - 1).Selected = True
+                    mbtnIPAdaugare.Enabled = True
                 End If
             End If
         End If
@@ -535,6 +547,12 @@ Public Class frmMain
         'deci reincarcarea se face doar dupa inchiderea lui.
         If frmAdaugareIP.Cancel <> True Then
             IncarcaListaIP(lstIP, lstClienti.FocusedItem.SubItems(0).Text, ContextMenuIP)
+            ' The reload leaves no IP focused; the first is selected again, as when a client is
+            ' selected, so the lists below it follow.
+            If lstIP.Items.Count > 0 Then
+                lstIP.Items(0).Focused = True
+                lstIP.Items(0).Selected = True
+            End If
 
             'Mesaj de informare cu reusita
             MsgBox("Adresa IP a fost introdusa cu succes!", MsgBoxStyle.Information)
@@ -582,7 +600,8 @@ Public Class frmMain
     Private Sub ModificareClientToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ModificareClientToolStripMenuItem.Click
         ' Cancel returns an empty string and skips the update. The comparison ignores case, so
         ' changing only letter case, such as "client a" to "Client A", is reported as no change
-        ' and not saved.
+        ' and not saved. With no focused client, as on an empty list, there is nothing to rename.
+        If lstClienti.FocusedItem Is Nothing Then Exit Sub
         Dim strDenumireClient As String = InputBox("Introduceti noul nume", "Modificare nume client", lstClienti.FocusedItem.SubItems(1).Text)
         If strDenumireClient <> "" Then
             If strDenumireClient.ToLower = lstClienti.FocusedItem.SubItems(1).Text.ToLower Then
@@ -606,11 +625,21 @@ Public Class frmMain
 
                     'Reincarcam lista de clienti
                     IncarcaListaClienti(lstClienti, ContextMenuClienti)
+                    ' The reload leaves no client focused; the renamed one is focused and selected
+                    ' again, since the other lists and buttons read the focused client.
+                    Dim objClient As ListViewItem
+                    For Each objClient In lstClienti.Items
+                        If objClient.Text = strIdClient Then
+                            objClient.Focused = True
+                            objClient.Selected = True
+                        End If
+                    Next
 
                     MsgBox("Numele clientului a fost modificat cu succes!", MsgBoxStyle.Information)
 
                 Catch ex As Exception
                     MsgBox(ex.Message)
+                    objConnect.Close()
                 End Try
             End If
         End If
@@ -622,7 +651,9 @@ Public Class frmMain
 
     Private Sub ComentariiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComentariiToolStripMenuItem.Click
         ' Cancel returns an empty string and leaves the comment as it is. The comment belongs to the
-        ' version, in the field CO_GetVersiuni returns as Comentarii.
+        ' version, in the field CO_GetVersiuni returns as Comentarii. With no focused version, such
+        ' as right after a reload, there is nothing to comment.
+        If lstVersiuni.FocusedItem Is Nothing Then Exit Sub
         Dim strComentarii As String = InputBox("Introduceti comentariile", "Comentarii versiune", lstVersiuni.FocusedItem.SubItems(4).Text)
         If strComentarii <> "" Then
             Dim objConnect As New SqlConnection(strConnect)
@@ -644,6 +675,7 @@ Public Class frmMain
                 IncarcaListaVersiuni(lstVersiuni, lstAplicatii.FocusedItem.SubItems(0).Text, lstIP.FocusedItem.SubItems(0).Text, ContextMenuVersiuni)
             Catch ex As Exception
                 MsgBox(ex.Message)
+                objConnect.Close()
             End Try
         End If
     End Sub

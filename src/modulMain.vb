@@ -58,6 +58,7 @@ Module modulMain
             cn.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
+            cn.Close()
         End Try
     End Sub
 
@@ -107,6 +108,7 @@ Module modulMain
             cn.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
+            cn.Close()
         End Try
     End Sub
 
@@ -152,6 +154,7 @@ Module modulMain
             cn.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
+            cn.Close()
         End Try
     End Sub
 
@@ -218,6 +221,7 @@ Module modulMain
             cn.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
+            cn.Close()
         End Try
     End Sub
 
@@ -335,6 +339,7 @@ Module modulMain
             cn.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
+            cn.Close()
         End Try
     End Sub
 

@@ -11,6 +11,8 @@ Public Class AdreseIPTests
                                                            Click(f, "btnSalvare")
                                                            ip.Text = "300.1.1.1"
                                                            Click(f, "btnSalvare")
+                                                           ip.Text = "10.1.2"
+                                                           Click(f, "btnSalvare")
                                                            ip.Text = "10.1.2.3"
                                                            Click(f, "btnSalvare")
                                                            CType(Find(f, "cboLocatii"), ComboBox).SelectedValue = k("Sediu")
@@ -20,10 +22,11 @@ Public Class AdreseIPTests
                                                            Click(f, "btnSalvare")
                                                        End Sub)
             Click(main, "mbtnIPAdaugare")
-            Assert.Equal({"Nu ati introdus adresa IP!", "Adresa IP nu este valida!", "Nu ati selectat locatia!", "Adresa IP exista deja in baza de date!", "Adresa IP a fost introdusa cu succes!"}, d.Shown)
+            Assert.Equal({"Nu ati introdus adresa IP!", "Adresa IP nu este valida!", "Adresa IP nu este valida!", "Nu ati selectat locatia!", "Adresa IP exista deja in baza de date!", "Adresa IP a fost introdusa cu succes!"}, d.Shown)
             Dim saved As DataRow = Sql("select IdAdresa, IdPartener, IdLocatie, Activ, Extern from AdreseIP where Adresa = '10.1.2.3'").Rows(0)
             Assert.Equal({saved(0), k("Alfa"), k("Sediu"), 0, 1}, saved.ItemArray)
             Assert.Contains(saved(0) & "|10.1.2.3|Sediu", Rows(Find(main, "lstIP")))
+            Assert.True(CType(Find(main, "lstIP"), ListView).Items(0).Selected)
         End Using
     End Sub
 
@@ -65,6 +68,10 @@ Public Class AdreseIPTests
             Click(main, "mbtnIPSalvare")
             Assert.Equal({0, 1, 1}, Column("AdreseIP", "Activ", "IdAdresa"))
             Assert.Equal({"Modificarile IP-urilor au fost salvate!", "Modificarile IP-urilor au fost salvate!"}, d.Shown)
+
+            Row(ips, ip3).Checked = False
+            Assert.DoesNotContain("Modificarile IP-urilor au fost salvate!", Unreachable(d, Sub() Click(main, "mbtnIPSalvare")))
+            Assert.True(CType(Find(main, "tsIP"), ToolStrip).Items("mbtnIPSalvare").Enabled)
         End Using
     End Sub
 

@@ -33,6 +33,7 @@ Public Class AplicatiiTests
         Insert("NomDrepturi", "IdDrept", "IdIpAddress, IdAplicatie, AfisareAplicatie", k("IP"), stocuri, 0)
         Dim ip2 As Integer = Insert("AdreseIP", "IdAdresa", "Adresa, IdPartener, IdLocatie, Activ", "10.0.0.7", k("Alfa"), Insert("Locatii", "IdLocatie", "Denumire", "Zona"), 0)
         Insert("NomDrepturi", "IdDrept", "IdIpAddress, IdAplicatie, AfisareAplicatie", ip2, stocuri, 1)
+        Dim beta As Integer = Insert("Clienti", "IdClient", "Denumire", "Beta")
         Using main As Form = Start(), d As New Dialogs()
             Dim aplicatii As Control = Find(main, "lstAplicatii")
             Row(aplicatii, k("Facturare")).Checked = False
@@ -45,6 +46,12 @@ Public Class AplicatiiTests
             Click(main, "mbtnAplicatiiSalvare")
             Assert.Equal({0, 1, 0}, Column("NomDrepturi", "AfisareAplicatie", "IdDrept"))
             Assert.Equal({"Modificarile aplicatiilor au fost salvate!", "Modificarile aplicatiilor au fost salvate!"}, d.Shown)
+
+            Row(aplicatii, stocuri).Checked = True
+            Choose(Row(Find(main, "lstClienti"), beta))
+            Click(main, "mbtnAplicatiiSalvare")
+            Assert.Equal(3, d.Shown.Count)
+            Assert.True(CType(Find(main, "tsAplicatii"), ToolStrip).Items("mbtnAplicatiiSalvare").Enabled)
         End Using
     End Sub
 

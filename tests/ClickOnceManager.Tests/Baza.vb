@@ -50,6 +50,23 @@ Public Module Baza
     End Function
 
     ''' <summary>
+    ''' Runs a step of a job while the program's connection names a port where no server listens,
+    ''' as when the server can't be reached, and returns the message boxes that step showed.
+    ''' </summary>
+    Public Function Unreachable(ByVal d As Dialogs, ByVal stepOfJob As Action) As String()
+        Dim field As Reflection.FieldInfo = GetType(frmMain).Assembly.GetType("ClickOnceManager.modulMain").GetField("strConnect")
+        Dim saved As Object = field.GetValue(Nothing)
+        Dim before As Integer = d.Shown.Count
+        field.SetValue(Nothing, "SERVER=127.0.0.1,1;Connect Timeout=2")
+        Try
+            stepOfJob()
+        Finally
+            field.SetValue(Nothing, saved)
+        End Try
+        Return d.Shown.Skip(before).ToArray()
+    End Function
+
+    ''' <summary>
     ''' One column of a table's rows, in the order of its key.
     ''' </summary>
     Public Function Column(ByVal table As String, ByVal name As String, ByVal key As String) As Object()

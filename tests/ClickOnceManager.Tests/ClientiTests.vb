@@ -33,11 +33,15 @@ Public Class ClientiTests
     End Sub
 
     <Fact>
-    Public Sub StartWithNoClientDisablesAdaugareIP()
+    Public Sub StartWithNoClientDisablesAdaugareIPUntilOneIsAdded()
         Reset()
-        Using main As Form = Start()
+        Using main As Form = Start(), d As New Dialogs(Dialogs.Typed("Alfa"))
             Assert.Empty(Rows(Find(main, "lstClienti")))
-            Assert.False(CType(Find(main, "tsIP"), ToolStrip).Items("mbtnIPAdaugare").Enabled)
+            Dim adaugareIP As ToolStripItem = CType(Find(main, "tsIP"), ToolStrip).Items("mbtnIPAdaugare")
+            Assert.False(adaugareIP.Enabled)
+            Click(main, "ModificareClientToolStripMenuItem")
+            Click(main, "mbtnClientiAdaugare")
+            Assert.True(adaugareIP.Enabled)
         End Using
     End Sub
 
@@ -59,11 +63,14 @@ Public Class ClientiTests
     Public Sub AdaugareClientRefusesCancelEmptyAndExistingNames()
         Reset()
         Insert("Clienti", "IdClient", "Denumire", "Ștefan Impex")
-        Using main As Form = Start(), d As New Dialogs(Dialogs.Cancelled, Dialogs.Typed(" "), Dialogs.Typed("ȘTEFAN IMPEX"))
+        Using main As Form = Start(), d As New Dialogs(Dialogs.Cancelled, Dialogs.Typed(" "), Dialogs.Typed("ȘTEFAN IMPEX"), Dialogs.Typed("Beta"))
             Click(main, "mbtnClientiAdaugare")
             Click(main, "mbtnClientiAdaugare")
             Click(main, "mbtnClientiAdaugare")
             Assert.Equal({" ", " ", "Nu ati introdus numele clientului!", " ", "Numele clientului exista deja in baza de date!"}, d.Shown)
+            Assert.Equal({"Ștefan Impex"}, Column("Clienti", "Denumire", "IdClient"))
+
+            Assert.DoesNotContain("Clientul a fost introdus cu succes!", Unreachable(d, Sub() Click(main, "mbtnClientiAdaugare")))
             Assert.Equal({"Ștefan Impex"}, Column("Clienti", "Denumire", "IdClient"))
         End Using
     End Sub
@@ -78,6 +85,7 @@ Public Class ClientiTests
             Assert.Equal({"Alfa", "Nu ati modificat numele clientului!", "Alfa", "Numele clientului a fost modificat cu succes!"}, d.Shown)
             Assert.Equal({"Alfa Nou"}, Column("Clienti", "Denumire", "IdClient"))
             Assert.Equal({k("Alfa") & "|Alfa Nou"}, Rows(Find(main, "lstClienti")))
+            Assert.True(CType(Find(main, "lstClienti"), ListView).Items(0).Selected)
         End Using
     End Sub
 

@@ -18,6 +18,7 @@ Public Class MeniuTests
                                                            Insert("LOG", "IdLog", "AdresaIP", "10.9.9.7")
                                                            Click(f, "UpdateLogToolStripMenuItem")
                                                            seen.AddRange({Rows(log).Length, Rows(log)(0)})
+                                                           Click(f, "SelectareIPToolStripMenuItem")
                                                            CType(log, ListView).Items(2).Focused = True
                                                            Click(f, "SelectareIPToolStripMenuItem")
                                                            Click(f, "btnInchide")

@@ -79,7 +79,8 @@ End Module
 ''' <summary>
 ''' Answers the dialogs that a job opens while it lives, from a timer on the test's thread as a user
 ''' would: a message box is read into Shown and closed; any other new window (an InputBox, a form
-''' of the program) gets the next answer, and an InputBox's text is read into Shown first.
+''' of the program) gets the next answer, and an InputBox's text is read into Shown first. An
+''' exception that an answer meets is read into Shown and its window closed.
 ''' </summary>
 Public Class Dialogs
     Implements IDisposable
@@ -120,7 +121,14 @@ Public Class Dialogs
             Else
                 If f.GetType() Is GetType(Form) Then Shown.Add(f.Controls.OfType(Of TextBox)().First().Text)
                 Dim answer As Action(Of Form) = answers.Dequeue()
-                f.BeginInvoke(Sub() answer(f))
+                f.BeginInvoke(Sub()
+                                  Try
+                                      answer(f)
+                                  Catch ex As Exception
+                                      Shown.Add(ex.Message)
+                                      f.Close()
+                                  End Try
+                              End Sub)
             End If
         Next
     End Sub

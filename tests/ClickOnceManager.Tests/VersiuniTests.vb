@@ -34,6 +34,10 @@ Public Class VersiuniTests
             Click(main, "mbtnVersiuniSalvare")
             Assert.Equal({k("2.0")}, Column("NomDrepturi", "IdVersiuneApp", "IdDrept"))
             Assert.Equal({"Noua versiune a fost salvata!", "Trebuie bifata cel putin o versiune!"}, d.Shown)
+
+            Row(versiuni, k("1.0")).Checked = True
+            Assert.DoesNotContain("Noua versiune a fost salvata!", Unreachable(d, Sub() Click(main, "mbtnVersiuniSalvare")))
+            Assert.True(CType(Find(main, "tsVersiuni"), ToolStrip).Items("mbtnVersiuniSalvare").Enabled)
         End Using
     End Sub
 
@@ -49,6 +53,8 @@ Public Class VersiuniTests
             Assert.Equal({"prima", "prima"}, d.Shown)
             Assert.Equal({DBNull.Value, "a doua"}, Column("Versiuni", "Comentarii", "IdVersiune"))
             Assert.Equal("a doua", Row(versiuni, k("1.0")).SubItems(4).Text)
+            Click(main, "ComentariiToolStripMenuItem")
+            Assert.Equal(2, d.Shown.Count)
         End Using
     End Sub
 
