@@ -235,18 +235,17 @@ Module modulMain
 
     Public Function VersionDate(ByVal strPath As String) As ArrayList
         Dim objdocument As XmlDocument
-        Dim manifest, deployment As XmlElement
+        Dim manifest, identity As XmlElement
         Dim arrDate As New ArrayList
         Try
             objdocument = New XmlDocument
             objdocument.Load(strPath)
             manifest = objdocument.DocumentElement
-            deployment = manifest("assemblyIdentity", manifest.NamespaceURI)
-            arrDate.AddRange({IO.File.GetLastWriteTime(strPath), deployment.GetAttribute("version")})
+            identity = manifest("assemblyIdentity", manifest.NamespaceURI)
+            arrDate.AddRange({IO.File.GetLastWriteTime(strPath), identity.GetAttribute("version")})
         Catch ex As Exception
 
         End Try
-        arrDate = arrDate
         Return arrDate
     End Function
 
