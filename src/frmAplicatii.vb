@@ -12,7 +12,7 @@ Public Class frmAplicatii
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        lblNumeClient.Text = "Adaugare aplicatii pentru clientul: " + numeClient.ToString
+        lblNumeClient.Text = "Adaugare aplicatii pentru clientul: " + numeClient
         lblAdresaIP.Text = "Adresa IP : " + adresaIP
 
         apps = listApp

@@ -278,7 +278,6 @@ Public Class frmMain
     Private Sub mbtnAplicatiiSalvare_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mbtnAplicatiiSalvare.Click
         'Se face salvarea lista aplicatii
         Dim ConnectionInstance As New SqlClient.SqlConnection(strConnect)
-        Dim strQuery As String
         Dim Cmd As SqlClient.SqlCommand
         Dim strUpdate As String = String.Empty
         Dim lstParametri As New List(Of SqlParameter)
@@ -305,7 +304,7 @@ Public Class frmMain
                     FlagCheck = 0
                 End If
 
-                'Contruim Query-ul cu pas=1
+                'Contruim Query-ul
                 strUpdate = strUpdate & "update NomDrepturi set AfisareAplicatie = " & FlagCheck.ToString & " where IdAplicatie = @IdAplicatie" & objAplicatie.Index.ToString & " and IdIpAddress = @IdIpAddress"
                 ' Parameter names carry the row index so they stay unique in the batch. For three
                 ' rows with the second unchecked the text reads "... = 1 where IdAplicatie =
@@ -330,17 +329,14 @@ Public Class frmMain
                 FlagCheck = "0"
             End If
 
-            'Construim Query-ul cu pas=1
+            'Construim Query-ul
             strUpdate = "update NomDrepturi set AfisareAplicatie = " & FlagCheck & " where IdAplicatie = @IdAplicatie and IdIpAddress = @IdIpAddress"
             lstParametri.Add(New SqlParameter("@IdAplicatie", lstAplicatii.FocusedItem.SubItems(0).Text))
             lstParametri.Add(New SqlParameter("@IdIpAddress", lstIP.FocusedItem.SubItems(0).Text))
         End If
 
-        'Construim Query
-        strQuery = strUpdate
-
         'Setam comanda
-        Cmd = New SqlCommand(strQuery, ConnectionInstance)
+        Cmd = New SqlCommand(strUpdate, ConnectionInstance)
         ' With an empty list neither branch runs, the command text stays empty and ExecuteNonQuery
         ' throws; the catch below shows that message and ends the save.
         Cmd.Parameters.AddRange(lstParametri.ToArray())
@@ -371,7 +367,6 @@ Public Class frmMain
     Private Sub mbtnIPSalvare_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mbtnIPSalvare.Click
         'Se face salvarea lista adrese IP
         Dim ConnectionInstance As New SqlClient.SqlConnection(strConnect)
-        Dim strQuery As String
         Dim Cmd As SqlClient.SqlCommand
         Dim strUpdate As String = String.Empty
         Dim lstParametri As New List(Of SqlParameter)
@@ -414,16 +409,13 @@ Public Class frmMain
                 FlagCheck = "0"
             End If
 
-            'Construim Query-ul cu pas=1
+            'Construim Query-ul
             strUpdate = "update AdreseIP set Activ = " & FlagCheck & " where IdAdresa = @IdAdresa"
             lstParametri.Add(New SqlParameter("@IdAdresa", lstIP.FocusedItem.SubItems(0).Text))
         End If
 
-        'Construim Query
-        strQuery = strUpdate
-
         'Setam comanda
-        Cmd = New SqlCommand(strQuery, ConnectionInstance)
+        Cmd = New SqlCommand(strUpdate, ConnectionInstance)
         Cmd.Parameters.AddRange(lstParametri.ToArray())
 
         Try

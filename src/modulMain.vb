@@ -278,7 +278,7 @@ Module modulMain
             ' user chooses.
             cbo.SelectedIndex = -1
         Catch ex As Exception
-            MsgBox("Eroare : " & ex.Message.ToString)
+            MsgBox("Eroare : " & ex.Message)
         End Try
     End Sub
 
