@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 4 to 6: adding an IP address and a location in frmAddIP, and saving the IPs' access.
+''' Adding an IP address and a location in frmAddIP, and saving the IPs' access.
 ''' </summary>
 Public Class AdreseIPTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 7 and 8: granting an application to an IP in frmAplicatii, and saving which applications
+''' Granting an application to an IP in frmAplicatii, and saving which applications
 ''' are shown.
 ''' </summary>
 Public Class AplicatiiTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 1 to 3: the start, adding a client and renaming one.
+''' The start, adding a client and renaming one.
 ''' </summary>
 Public Class ClientiTests
 

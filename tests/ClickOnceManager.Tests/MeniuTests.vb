@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 12 to 14, from the main menu: the log, closing the program and the applications' settings.
+''' From the main menu: the log, closing the program and the applications' settings.
 ''' </summary>
 Public Class MeniuTests
 

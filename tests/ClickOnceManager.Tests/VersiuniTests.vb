@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 9 to 11: the versions list with what the deployment manifests say, choosing the version
+''' The versions list with what the deployment manifests say, choosing the version
 ''' and commenting one.
 ''' </summary>
 Public Class VersiuniTests
